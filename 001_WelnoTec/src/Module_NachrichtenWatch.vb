@@ -1,0 +1,32 @@
+Imports System.Runtime.InteropServices
+
+
+Public Structure COPYDATASTRUC
+    Public dwData As IntPtr
+    Public cbData As Integer
+    Public lpData As IntPtr
+End Structure
+
+
+Public Class testing
+    Implements IMessageFilter
+
+
+    Public Function PreFilterMessage(ByRef m As Message) As Boolean Implements IMessageFilter.PreFilterMessage
+        If m.Msg = 74 Then
+            Dim s As String
+            Dim cds As New COPYDATASTRUC
+            ' The field order of COPYDATASTRUC must match the sender's layout read here.
+            cds = Marshal.PtrToStructure(m.LParam, cds.GetType())
+            If cds.cbData > 0 Then
+                s = Marshal.PtrToStringUni(cds.lpData, cds.cbData)
+                MsgBox(s)
+            End If
+            ' Returning True keeps message 74 from being dispatched further.
+            Return True
+        End If
+        Return False
+
+    End Function
+
+End Class

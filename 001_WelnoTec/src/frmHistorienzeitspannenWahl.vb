@@ -1,0 +1,5 @@
+Public Class frmHistorienzeitspannenWahl
+    Private Overloads Sub Show()
+
+    End Sub
+End Class
