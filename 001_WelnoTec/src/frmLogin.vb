@@ -11,6 +11,7 @@ Public Class frmLogin
     Public Declare Function SendMessage Lib "User32" Alias "SendMessage" (ByVal _
  Handle As IntPtr, ByVal msg As Integer, ByVal wParam As IntPtr, ByVal lParam As _
  IntPtr) As IntPtr
+    Const WM_COPYDATA As Integer = &H4A
     Private Sub OK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK.Click
 
         'Authenticate

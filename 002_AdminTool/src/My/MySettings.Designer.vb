@@ -34,4 +34,14 @@ Namespace My
             End Get
         End Property
     End Class
+
+    <Global.Microsoft.VisualBasic.HideModuleNameAttribute()> _
+    Friend Module MySettingsProperty
+
+        Friend ReadOnly Property Settings() As Global.AdminTool.My.MySettings
+            Get
+                Return Global.AdminTool.My.MySettings.Default
+            End Get
+        End Property
+    End Module
 End Namespace
