@@ -54,6 +54,21 @@ Public Module Ui
         End While
     End Sub
 
+    ''' <summary>Raises the control's KeyDown, as a key press does.</summary>
+    Public Sub Taste(c As Control, k As Keys)
+        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {New KeyEventArgs(k)})
+    End Sub
+
+    ''' <summary>The text box whose Tag is the given title.</summary>
+    Public Function Feld(f As Control, tag As String) As TextBox
+        For Each c As Control In f.Controls
+            If TypeOf c Is TextBox AndAlso CStr(c.Tag) = tag Then Return CType(c, TextBox)
+            Dim t As TextBox = Feld(c, tag)
+            If t IsNot Nothing Then Return t
+        Next
+        Return Nothing
+    End Function
+
     Public Function Offen(Of T As Form)() As T
         Return Application.OpenForms.OfType(Of T).FirstOrDefault(Function(f) f.Visible)
     End Function

@@ -54,4 +54,41 @@ Public Module Umgebung
         login.OK.PerformClick()
         Return WelnoTec.My.MyProject.Forms.frmTdCRM
     End Function
+
+    ''' <summary>Adds a customer through the main window's button and KundenHinzufuegen; returns its id.</summary>
+    Public Function NeuerKunde(haupt As WelnoTec.frmTdCRM, name As String, ParamArray infos As String()) As Integer
+        Ui.Dialog(Of WelnoTec.KundenHinzufuegen)(Sub(d)
+                                                     d.TextBox1.Text = name
+                                                     For i As Integer = 0 To infos.Length - 1 Step 2
+                                                         Ui.Feld(d, infos(i)).Text = infos(i + 1)
+                                                     Next
+                                                     d.btnKDspeichern.PerformClick()
+                                                 End Sub)
+        haupt.btnKDhinzufügen.PerformClick()
+        Return CInt(Wert("select max(Kunde_Id) from Kunde"))
+    End Function
+
+    ''' <summary>Adds hardware to the chosen customer through HardwareHinzufuegen; returns its id.</summary>
+    Public Function NeueHardware(haupt As WelnoTec.frmTdCRM, name As String, ParamArray infos As String()) As Integer
+        Ui.Dialog(Of WelnoTec.HardwareHinzufuegen)(Sub(d)
+                                                       d.TextBox1.Text = name
+                                                       For i As Integer = 0 To infos.Length - 1 Step 2
+                                                           Ui.Feld(d, infos(i)).Text = infos(i + 1)
+                                                       Next
+                                                       d.btnKDspeichern.PerformClick()
+                                                   End Sub)
+        haupt.btnHardHinzufügen.PerformClick()
+        Return CInt(Wert("select max(Objekt_Id) from Objekt"))
+    End Function
+
+    ''' <summary>Adds a history entry to the chosen hardware through frmHistorieHinzu.</summary>
+    Public Sub NeuerEintrag(haupt As WelnoTec.frmTdCRM, titel As String, datum As Date)
+        Ui.Dialog(Of WelnoTec.frmHistorieHinzu)(Sub(d)
+                                                    d.txtTitel.Text = titel
+                                                    d.txtBeschreibung.Text = "Beschreibung " & titel
+                                                    d.dtpHistorieDatum.Value = datum
+                                                    d.Button2.PerformClick()
+                                                End Sub)
+        haupt.btnHistorieHinzufügen.PerformClick()
+    End Sub
 End Module
