@@ -112,6 +112,8 @@ Public Class HardwareHinzufuegen
     Private Sub HardwareHinzufuegen_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         Dim Rs As Dictionary(Of String, Object)
 
+        ' The dialog is opened again and again: nothing of the last record stays.
+        AllgemeinFunktionen.clearInput(Me)
         If EditierModus Then
 
 

@@ -22,6 +22,7 @@ Public Class frmHistorieHinzu
     ''' </summary>
     Public Sub ShowDialog(ObjektId As Int64)
         Me.ObjektId = ObjektId
+        txtBeschreibung.Text = "" : txtTitel.Text = ""
         dtpHistorieDatum.Value = Date.Now
         MyBase.ShowDialog()
     End Sub
