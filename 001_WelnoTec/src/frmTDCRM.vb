@@ -23,7 +23,8 @@ Public Class frmTdCRM
                 ' An empty payload opens no window.
                 If CDS.cbData > 0 Then
 
-                    Argumente = Marshal.PtrToStringAnsi(CDS.lpData, CDS.cbData)
+                    ' cbData counts the sender's closing null character, which is no part of the text.
+                    Argumente = Marshal.PtrToStringAnsi(CDS.lpData, CDS.cbData).TrimEnd(vbNullChar)
                     ret.MessageQueue.Add(Argumente)
                     ret.Show()
                 End If
@@ -52,8 +53,9 @@ Public Class frmTdCRM
     Public MessageQueue As New List(Of String)
 
     Private Sub frmTdCRM_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        ' Removes this user's LOG row on every close, including the close after a failed customer
-        ' lookup in Load.
+        ' Only the main window's close removes this user's LOG rows (login and locks) and ends the
+        ' program; a caller window, or one that Load closes after a failed lookup, just closes.
+        If Me IsNot My.Forms.frmTdCRM Then Return
         SqlHelfer.DeleteRow("LOG", "USER", My.Settings.userid)
 
         frmLogin.Close()
@@ -244,7 +246,9 @@ Public Class frmTdCRM
             ' 0 here means no row matched at all.
             If (customerWithMaxMatches = 0) Then
                 MsgBox("Kein Kundeneintrag gefunden.")
-                Me.Close()
+                ' Closed once Show is done: a form that closes inside its own Load makes Mono's
+                ' Show throw.
+                Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
             End If
 
             cmbKunden.SelectedIndex = customerWithMaxMatches
