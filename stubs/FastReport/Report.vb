@@ -37,7 +37,7 @@ Namespace FastReport
             If Daten IsNot Nothing Then
                 For Each t As DataTable In Daten.Tables
                     Dim seite As New TabPage(t.TableName & " (" & t.Rows.Count & ")")
-                    seite.Controls.Add(New DataGridView With {.Dock = DockStyle.Fill, .DataSource = t, .ReadOnly = True})
+                    seite.Controls.Add(New DataGridView With {.Dock = DockStyle.Fill, .DataSource = t, .ReadOnly = True, .AllowUserToAddRows = False})
                     tabs.TabPages.Add(seite)
                 Next
             End If
