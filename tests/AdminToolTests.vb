@@ -7,7 +7,7 @@ Public Class AdminToolTests
         Return f
     End Function
 
-    Private Shared Sub Ausfuellen(f As AdminTool.Admin, mandant As String, server As String, port As String, benutzer As String, passwort As String)
+    Friend Shared Sub Ausfuellen(f As AdminTool.Admin, mandant As String, server As String, port As String, benutzer As String, passwort As String)
         f.txtMandant.Text = mandant : f.txtServer.Text = server : f.txtPort.Text = port
         f.txtBenutzer.Text = benutzer : f.txtPasswort.Text = passwort : f.txtDatenbank.Text = "crm"
         f.ComboBox1.SelectedItem = "MS-SQL"

@@ -42,8 +42,7 @@ Public Class LoginTests
                    a.Show()
                    For Each name As String In {"Erste GmbH", "Zweite AG"}
                        a.btnMandantHinzu.PerformClick()
-                       a.txtMandant.Text = name : a.txtServer.Text = "127.0.0.1" : a.txtBenutzer.Text = "sa" : a.txtPasswort.Text = "geheim"
-                       a.txtPort.Text = Umgebung.Port() : a.txtDatenbank.Text = "crm"
+                       AdminToolTests.Ausfuellen(a, name, "127.0.0.1", Umgebung.Port(), "sa", "geheim")
                        a.btnSpeichern.PerformClick()
                    Next
                    a.Close()

@@ -55,28 +55,25 @@ Public Module Umgebung
         Return WelnoTec.My.MyProject.Forms.frmTdCRM
     End Function
 
+    ''' <summary>Fills a data sheet dialog: the name box, then each tagged box given as title, value; saves.</summary>
+    Private Sub Datenblatt(d As Form, namensfeld As TextBox, name As String, infos As String(), speichern As Button)
+        namensfeld.Text = name
+        For i As Integer = 0 To infos.Length - 1 Step 2
+            Ui.Feld(d, infos(i)).Text = infos(i + 1)
+        Next
+        speichern.PerformClick()
+    End Sub
+
     ''' <summary>Adds a customer through the main window's button and KundenHinzufuegen; returns its id.</summary>
     Public Function NeuerKunde(haupt As WelnoTec.frmTdCRM, name As String, ParamArray infos As String()) As Integer
-        Ui.Dialog(Of WelnoTec.KundenHinzufuegen)(Sub(d)
-                                                     d.TextBox1.Text = name
-                                                     For i As Integer = 0 To infos.Length - 1 Step 2
-                                                         Ui.Feld(d, infos(i)).Text = infos(i + 1)
-                                                     Next
-                                                     d.btnKDspeichern.PerformClick()
-                                                 End Sub)
+        Ui.Dialog(Of WelnoTec.KundenHinzufuegen)(Sub(d) Datenblatt(d, d.TextBox1, name, infos, d.btnKDspeichern))
         haupt.btnKDhinzufügen.PerformClick()
         Return CInt(Wert("select max(Kunde_Id) from Kunde"))
     End Function
 
     ''' <summary>Adds hardware to the chosen customer through HardwareHinzufuegen; returns its id.</summary>
     Public Function NeueHardware(haupt As WelnoTec.frmTdCRM, name As String, ParamArray infos As String()) As Integer
-        Ui.Dialog(Of WelnoTec.HardwareHinzufuegen)(Sub(d)
-                                                       d.TextBox1.Text = name
-                                                       For i As Integer = 0 To infos.Length - 1 Step 2
-                                                           Ui.Feld(d, infos(i)).Text = infos(i + 1)
-                                                       Next
-                                                       d.btnKDspeichern.PerformClick()
-                                                   End Sub)
+        Ui.Dialog(Of WelnoTec.HardwareHinzufuegen)(Sub(d) Datenblatt(d, d.TextBox1, name, infos, d.btnKDspeichern))
         haupt.btnHardHinzufügen.PerformClick()
         Return CInt(Wert("select max(Objekt_Id) from Objekt"))
     End Function
