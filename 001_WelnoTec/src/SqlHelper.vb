@@ -345,7 +345,8 @@ Public Class SqlHelper
             ' Gemeinsamer Codeblock für "double" und "normale" Rückgabevariante
             If Not IsNothing(udb) Then
                 Dim temp2 As String = udb
-                If Regex.IsMatch(temp2, "[0-9]+,[0-9]*") Then
+                ' Only a number's decimal comma becomes a point; text is stored as it is.
+                If TypeName(Daten.Item(Schlussel)) <> "String" AndAlso Regex.IsMatch(temp2, "[0-9]+,[0-9]*") Then
                     temp2 = temp2.Replace(",", ".")
                 End If
 
@@ -406,7 +407,8 @@ Public Class SqlHelper
                     ' Gemeinsamer Codeblock für "double" und "normale" Rückgabevariante
                     If Not IsNothing(udb) Then
                         Dim temp2 As String = udb
-                        If Regex.IsMatch(temp2, "[0-9]+,[0-9]*") Then
+                        ' Only a number's decimal comma becomes a point; text is stored as it is.
+                        If TypeName(Daten.Item(Schlussel)) <> "String" AndAlso Regex.IsMatch(temp2, "[0-9]+,[0-9]*") Then
                             temp2 = temp2.Replace(",", ".")
                         End If
                         udb = temp2
@@ -473,7 +475,8 @@ Public Class SqlHelper
             ' Gemeinsamer Codeblock für "double" und "normale" Rückgabevariante
             If Not IsNothing(udb) Then
                 Dim temp2 As String = udb
-                If Regex.IsMatch(temp2, "[0-9]+,[0-9]*") Then
+                ' Only a number's decimal comma becomes a point; text is stored as it is.
+                If TypeName(paar.Value) <> "String" AndAlso Regex.IsMatch(temp2, "[0-9]+,[0-9]*") Then
                     temp2 = temp2.Replace(",", ".")
                 End If
                 udb = temp2
@@ -499,7 +502,7 @@ Public Class SqlHelper
         End If
         dr.Close()
 
-        Dim sqlCmd As SqlCommand = New SqlCommand("Select ident_current('" & TabellenName & "')AS ID ", Conn)
+        Dim sqlCmd As SqlCommand = New SqlCommand("Select @@IDENTITY AS ID ", Conn)
         Dim sdr As SqlDataReader = sqlCmd.ExecuteReader()
         sdr.Read()
         Dim Id As Decimal = sdr.GetDecimal(0)
@@ -801,7 +804,8 @@ Public Class SqlHelper
             ' Gemeinsamer Codeblock für "double" und "normale" Variante
             If Not IsNothing(udb) Then
                 Dim temp2 As String = udb
-                If Regex.IsMatch(temp2, "[0-9]+,[0-9]*") Then
+                ' Only a number's decimal comma becomes a point; text is stored as it is.
+                If TypeName(Daten.Item(Schlussel)) <> "String" AndAlso Regex.IsMatch(temp2, "[0-9]+,[0-9]*") Then
                     temp2 = temp2.Replace(",", ".")
                 End If
                 udb = temp2
@@ -915,13 +919,13 @@ Public Class SqlHelper
             Return Nothing
         End If
         Dim query As String = "SELECT SUBSTRING(UHRZEIT,1,2) As Stunde, " &
-                            "(SELECT AVG(BONSUMME) FROM KASSENBON WHERE DATUM LIKE '%" + datum + "' AND WOCHENTAG = 1 AND UHRZEIT LIKE ('%' + SUBSTRING(kb.UHRZEIT,1,2) + '%')) As Montag, " +
-                            " (SELECT AVG(BONSUMME) FROM KASSENBON WHERE DATUM LIKE '%" + datum + "' AND WOCHENTAG = 2 AND UHRZEIT LIKE ('%' + SUBSTRING(kb.UHRZEIT,1,2) + '%')) As Dienstag, " +
-                            " (SELECT AVG(BONSUMME) FROM KASSENBON WHERE DATUM LIKE '%" + datum + "' AND WOCHENTAG = 3 AND UHRZEIT LIKE ('%' + SUBSTRING(kb.UHRZEIT,1,2) + '%')) As Mittwoch, " +
-                            " (SELECT AVG(BONSUMME) FROM KASSENBON WHERE DATUM LIKE '%" + datum + "' AND WOCHENTAG = 4 AND UHRZEIT LIKE ('%' + SUBSTRING(kb.UHRZEIT,1,2) + '%')) As Donnerstag, " +
-                            " (SELECT AVG(BONSUMME) FROM KASSENBON WHERE DATUM LIKE '%" + datum + "' AND WOCHENTAG = 5 AND UHRZEIT LIKE ('%' + SUBSTRING(kb.UHRZEIT,1,2) + '%')) As Freitag, " +
-                            " (SELECT AVG(BONSUMME) FROM KASSENBON WHERE DATUM LIKE '%" + datum + "' AND WOCHENTAG = 6 AND UHRZEIT LIKE ('%' + SUBSTRING(kb.UHRZEIT,1,2) + '%')) As Samstag, " +
-                            " (SELECT AVG(BONSUMME) FROM KASSENBON WHERE DATUM LIKE '%" + datum + "' AND WOCHENTAG = 7 AND UHRZEIT LIKE ('%' + SUBSTRING(kb.UHRZEIT,1,2) + '%')) As Sonntag " +
+                            "(SELECT AVG(BONSUMME) FROM KASSENBON WHERE DATUM LIKE '%" + datum + "' AND WOCHENTAG = 1 AND UHRZEIT LIKE (SUBSTRING(kb.UHRZEIT,1,2) + '%')) As Montag, " +
+                            " (SELECT AVG(BONSUMME) FROM KASSENBON WHERE DATUM LIKE '%" + datum + "' AND WOCHENTAG = 2 AND UHRZEIT LIKE (SUBSTRING(kb.UHRZEIT,1,2) + '%')) As Dienstag, " +
+                            " (SELECT AVG(BONSUMME) FROM KASSENBON WHERE DATUM LIKE '%" + datum + "' AND WOCHENTAG = 3 AND UHRZEIT LIKE (SUBSTRING(kb.UHRZEIT,1,2) + '%')) As Mittwoch, " +
+                            " (SELECT AVG(BONSUMME) FROM KASSENBON WHERE DATUM LIKE '%" + datum + "' AND WOCHENTAG = 4 AND UHRZEIT LIKE (SUBSTRING(kb.UHRZEIT,1,2) + '%')) As Donnerstag, " +
+                            " (SELECT AVG(BONSUMME) FROM KASSENBON WHERE DATUM LIKE '%" + datum + "' AND WOCHENTAG = 5 AND UHRZEIT LIKE (SUBSTRING(kb.UHRZEIT,1,2) + '%')) As Freitag, " +
+                            " (SELECT AVG(BONSUMME) FROM KASSENBON WHERE DATUM LIKE '%" + datum + "' AND WOCHENTAG = 6 AND UHRZEIT LIKE (SUBSTRING(kb.UHRZEIT,1,2) + '%')) As Samstag, " +
+                            " (SELECT AVG(BONSUMME) FROM KASSENBON WHERE DATUM LIKE '%" + datum + "' AND WOCHENTAG = 7 AND UHRZEIT LIKE (SUBSTRING(kb.UHRZEIT,1,2) + '%')) As Sonntag " +
                             "FROM  " &
                             " KASSENBON AS kb " &
                             "GROUP BY  " &
@@ -1004,13 +1008,13 @@ Public Class SqlHelper
             Return Nothing
         End If
         Dim query As String = "SELECT SUBSTRING(kb.UHRZEIT,1,2) As Stunde, " &
-                            "(SELECT COUNT(BONSUMME) FROM KASSENBON WHERE DATUM LIKE '%" + datum + "' AND WOCHENTAG = 1 AND UHRZEIT LIKE ('%' + SUBSTRING(kb.UHRZEIT,1,2) + '%')) As Montag, " +
-                            " (SELECT COUNT(BONSUMME) FROM KASSENBON WHERE DATUM LIKE '%" + datum + "' AND WOCHENTAG = 2 AND UHRZEIT LIKE ('%' + SUBSTRING(kb.UHRZEIT,1,2) + '%')) As Dienstag, " +
-                            " (SELECT COUNT(BONSUMME) FROM KASSENBON WHERE DATUM LIKE '%" + datum + "' AND WOCHENTAG = 3 AND UHRZEIT LIKE ('%' + SUBSTRING(kb.UHRZEIT,1,2) + '%')) As Mittwoch, " +
-                            " (SELECT COUNT(BONSUMME) FROM KASSENBON WHERE DATUM LIKE '%" + datum + "' AND WOCHENTAG = 4 AND UHRZEIT LIKE ('%' + SUBSTRING(kb.UHRZEIT,1,2) + '%')) As Donnerstag, " +
-                            " (SELECT COUNT(BONSUMME) FROM KASSENBON WHERE DATUM LIKE '%" + datum + "' AND WOCHENTAG = 5 AND UHRZEIT LIKE ('%' + SUBSTRING(kb.UHRZEIT,1,2) + '%')) As Freitag, " +
-                            " (SELECT COUNT(BONSUMME) FROM KASSENBON WHERE DATUM LIKE '%" + datum + "' AND WOCHENTAG = 6 AND UHRZEIT LIKE ('%' + SUBSTRING(kb.UHRZEIT,1,2) + '%')) As Samstag, " +
-                            " (SELECT COUNT(BONSUMME) FROM KASSENBON WHERE DATUM LIKE '%" + datum + "' AND WOCHENTAG = 7 AND UHRZEIT LIKE ('%' + SUBSTRING(kb.UHRZEIT,1,2) + '%')) As Sonntag " +
+                            "(SELECT COUNT(BONSUMME) FROM KASSENBON WHERE DATUM LIKE '%" + datum + "' AND WOCHENTAG = 1 AND UHRZEIT LIKE (SUBSTRING(kb.UHRZEIT,1,2) + '%')) As Montag, " +
+                            " (SELECT COUNT(BONSUMME) FROM KASSENBON WHERE DATUM LIKE '%" + datum + "' AND WOCHENTAG = 2 AND UHRZEIT LIKE (SUBSTRING(kb.UHRZEIT,1,2) + '%')) As Dienstag, " +
+                            " (SELECT COUNT(BONSUMME) FROM KASSENBON WHERE DATUM LIKE '%" + datum + "' AND WOCHENTAG = 3 AND UHRZEIT LIKE (SUBSTRING(kb.UHRZEIT,1,2) + '%')) As Mittwoch, " +
+                            " (SELECT COUNT(BONSUMME) FROM KASSENBON WHERE DATUM LIKE '%" + datum + "' AND WOCHENTAG = 4 AND UHRZEIT LIKE (SUBSTRING(kb.UHRZEIT,1,2) + '%')) As Donnerstag, " +
+                            " (SELECT COUNT(BONSUMME) FROM KASSENBON WHERE DATUM LIKE '%" + datum + "' AND WOCHENTAG = 5 AND UHRZEIT LIKE (SUBSTRING(kb.UHRZEIT,1,2) + '%')) As Freitag, " +
+                            " (SELECT COUNT(BONSUMME) FROM KASSENBON WHERE DATUM LIKE '%" + datum + "' AND WOCHENTAG = 6 AND UHRZEIT LIKE (SUBSTRING(kb.UHRZEIT,1,2) + '%')) As Samstag, " +
+                            " (SELECT COUNT(BONSUMME) FROM KASSENBON WHERE DATUM LIKE '%" + datum + "' AND WOCHENTAG = 7 AND UHRZEIT LIKE (SUBSTRING(kb.UHRZEIT,1,2) + '%')) As Sonntag " +
                             "FROM  " &
                             " KASSENBON AS kb " &
                             "GROUP BY  " &
@@ -1129,6 +1133,8 @@ Public Class SqlHelper
         If IsNothing(dr) Then
             Return False
         End If
+        dr.Close()
+        Conn.Close()
         Return True
     End Function
 
@@ -1143,7 +1149,7 @@ Public Class SqlHelper
         Else
             daten = GetAllBy(TabellenName, 1, 1, True, "*", Nothing, Bedingungen)
         End If
-        If daten.Count = 0 Then
+        If IsNothing(daten) OrElse daten.Count = 0 Then
             Return
         End If
         If Not ErhalteSpalten Then
@@ -1248,6 +1254,8 @@ Public Class SqlHelper
             tmp2 = [Enum].Parse(GetType(SqlDbType), tmp, True)
             Felder.Add(result.GetString(3).ToLower, New Dictionary(Of String, Object) From {{"datentype", CType(tmp2, SqlDbType)}, {"scale", result.GetValue(8)}, {"precision", result.GetValue(6)}, {"size", result.GetValue(7)}})
         End While
+        result.Close()
+        Conn.Close()
         Dim Daten As ArrayList = GetAllBy(Ursprungstabelle, SchluesselSpalte, SchluesselWert)
         Dim DatenListe As New List(Of Dictionary(Of String, Object))
         For Each Zeile As Dictionary(Of String, Object) In Daten
@@ -1255,9 +1263,10 @@ Public Class SqlHelper
         Next
         Dim query As String = "insert into " & Zieltabelle & "("
         For Each par As KeyValuePair(Of String, Object) In Felder
-            query &= par.Key.ToUpper() + " = @" + par.Key & ", "
+            query &= par.Key.ToUpper() & ", "
         Next
         query = query.Substring(0, query.Length - 2)
+        query &= ") values(@" & String.Join(", @", Felder.Keys) & ")"
         Return ExecuteTransaction(query, Felder, DatenListe)
     End Function
 
