@@ -21,6 +21,9 @@ Public Class LoginTests
                    Assert.True(haupt.Visible, String.Join("|", Ui.Meldungen))
                    Assert.Equal(1, Umgebung.Abfrage("select * from LOG where TABELLE = 'LOGIN' and [USER] = '1'").Count)
                    Assert.Equal(1, Umgebung.Abfrage("select * from LOG where TABELLE = 'LIZENZ' and DATENSATZ = 'DEMO'").Count)
+                   Assert.DoesNotContain("admin", WelnoTec.My.MySettings.Default.LoginPasswd)
+                   WelnoTec.My.MyProject.Forms.frmLogin = Nothing
+                   Assert.Equal("admin", Login().PasswordTextBox.Text)
                End Sub)
     End Sub
 
@@ -40,14 +43,14 @@ Public Class LoginTests
                    File.Delete(Umgebung.Setconf)
                    Dim a As New AdminTool.Admin
                    a.Show()
-                   For Each name As String In {"Erste GmbH", "Zweite AG"}
+                   For Each name As String In {"Erste GmbH", "Zweite; AG"}
                        a.btnMandantHinzu.PerformClick()
                        AdminToolTests.Ausfuellen(a, name, "127.0.0.1", Umgebung.Port(), "sa", "geheim")
                        a.btnSpeichern.PerformClick()
                    Next
                    a.Close()
                    Dim f As WelnoTec.frmLogin = Login()
-                   Assert.Equal({"Erste GmbH", "Zweite AG"}, f.MandantenComboBox.Items.Cast(Of String).ToArray())
+                   Assert.Equal({"Erste GmbH", "Zweite; AG"}, f.MandantenComboBox.Items.Cast(Of String).ToArray())
                    Assert.Contains("Zeitraum für die Demoversion ist abgelaufen!" & vbNewLine & "Bitte erwerben Sie eine Vollversion!", Ui.Meldungen)
                End Sub)
     End Sub

@@ -41,7 +41,7 @@ CREATE TABLE [USER] (
     [NACHNAME] NVARCHAR(100) NULL,
     [ABTEILUNG] NVARCHAR(100) NULL,
     [KURZINFO] NVARCHAR(255) NULL,
-    [PASSWD] NVARCHAR(50) NULL
+    [PASSWD] NVARCHAR(100) NULL
 )
 GO
 CREATE TABLE [LOG] (
@@ -51,6 +51,7 @@ CREATE TABLE [LOG] (
     [USER] NVARCHAR(255) NULL
 )
 GO
--- The first user, so that a new database can be logged into.
-INSERT INTO [USER] ([USERNAME], [VORNAME], [NACHNAME], [PASSWD]) VALUES ('admin', 'Admin', 'Administrator', 'admin')
+-- The first user, so that a new database can be logged into: admin, password admin. PASSWD holds
+-- the password's salted hash (PBKDF2, as Kryptographie.PasswortHash makes it), never the password.
+INSERT INTO [USER] ([USERNAME], [VORNAME], [NACHNAME], [PASSWD]) VALUES ('admin', 'Admin', 'Administrator', 'jxu1YwTt2LqabfrIoG9TOQ==:xGIbge8bT4SSPeB3dGJN7VwZbGhX4eFC3JjVD+33Uh8=')
 GO

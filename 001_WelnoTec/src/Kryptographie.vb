@@ -43,4 +43,30 @@ Module Kryptographie
         Return output
     End Function
 
+    ''' <summary>
+    ''' gesalzener PBKDF2-Hash (SHA-256) eines Benutzerpassworts, wie ihn die Tabelle USER speichert.
+    ''' </summary>
+    ''' <returns>Salz und Hash, Base64-codiert, durch ":" getrennt</returns>
+    Public Function PasswortHash(ByVal Passwort As String) As String
+        Dim Salz(15) As Byte
+        Using Zufall As New RNGCryptoServiceProvider
+            Zufall.GetBytes(Salz)
+        End Using
+        Using Ableitung As New Rfc2898DeriveBytes(Passwort, Salz, 100000, HashAlgorithmName.SHA256)
+            Return Convert.ToBase64String(Salz) & ":" & Convert.ToBase64String(Ableitung.GetBytes(32))
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' prüft ein Passwort gegen den gespeicherten Wert aus PasswortHash. Ein Passwort, das noch im
+    ''' Klartext gespeichert ist, wird verglichen wie bisher, bis der Benutzer neu gespeichert wird.
+    ''' </summary>
+    Public Function PasswortPruefen(ByVal Passwort As String, ByVal Gespeichert As String) As Boolean
+        If Not RegularExpressions.Regex.IsMatch(Gespeichert, "^[A-Za-z0-9+/]{22}==:[A-Za-z0-9+/]{43}=$") Then Return Gespeichert = Passwort
+        Dim Teile() As String = Gespeichert.Split(":"c)
+        Using Ableitung As New Rfc2898DeriveBytes(Passwort, Convert.FromBase64String(Teile(0)), 100000, HashAlgorithmName.SHA256)
+            Return Convert.ToBase64String(Ableitung.GetBytes(32)) = Teile(1)
+        End Using
+    End Function
+
 End Module

@@ -12,6 +12,7 @@ Public Class Mitarbeiter
         If Me.dgvmitarbeiter.RowCount > 0 Then
             Me.Sqlhelfer.FillForm(Me.tbcMAuser, "USER", CInt(Me.dgvmitarbeiter.CurrentRow.Cells("USER_Id").Value))
         End If
+        Me.txtMApasswd.Text = "" 'gespeichert ist nur der Hash; ein neues Passwort ersetzt ihn
         Me.KeyPreview = True
     End Sub
     Private Sub funktionstasten(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
@@ -88,7 +89,7 @@ Public Class Mitarbeiter
         Me.txtMAkurzinfo.Text = CStr(Me.dgvmitarbeiter.CurrentRow.Cells("KURZINFO").Value)
         Me.txtMAlogin.Text = CStr(Me.dgvmitarbeiter.CurrentRow.Cells("USERNAME").Value)
         Me.txtMAnachname.Text = CStr(Me.dgvmitarbeiter.CurrentRow.Cells("NACHNAME").Value)
-        Me.txtMApasswd.Text = CStr(Me.dgvmitarbeiter.CurrentRow.Cells("PASSWD").Value)
+        Me.txtMApasswd.Text = "" 'gespeichert ist nur der Hash; ein neues Passwort ersetzt ihn
         Me.txtMAvorname.Text = CStr(Me.dgvmitarbeiter.CurrentRow.Cells("VORNAME").Value)
         Me.txtpersonalnr.Text = CStr(Me.dgvmitarbeiter.CurrentRow.Cells("PERSONALNR").Value)
     End Sub
@@ -101,10 +102,12 @@ Public Class Mitarbeiter
             Case "changed"
                 Me.Sqlhelfer.UpdateRow("USER", CInt(Me.dgvmitarbeiter.CurrentRow.Cells("USER_Id").Value), neuermitarbeiter())
                 Me.Sqlhelfer.FillDGV(Me.dgvmitarbeiter, "USER", , Me.ma_spalten)
+                dgvmitarbeiter_CurrentCellChanged(sender, e) 'Felder neu aus der aktuellen Zeile, die beim Neuladen leer war
                 Me.datensatz = "unchanged"
             Case "new"
                 Me.Sqlhelfer.InsertRow("USER", neuermitarbeiter())
                 Me.Sqlhelfer.FillDGV(Me.dgvmitarbeiter, "USER", , Me.ma_spalten)
+                dgvmitarbeiter_CurrentCellChanged(sender, e) 'Felder neu aus der aktuellen Zeile, die beim Neuladen leer war
                 Me.datensatz = "unchanged"
 
         End Select
@@ -115,7 +118,7 @@ Public Class Mitarbeiter
         dict.Add("KURZINFO", Me.txtMAkurzinfo.Text)
         dict.Add("USERNAME", Me.txtMAlogin.Text)
         dict.Add("NACHNAME", Me.txtMAnachname.Text)
-        dict.Add("PASSWD", Me.txtMApasswd.Text)
+        If Me.txtMApasswd.Text <> "" Then dict.Add("PASSWD", PasswortHash(Me.txtMApasswd.Text)) 'leer: das gespeicherte bleibt
         dict.Add("VORNAME", Me.txtMAvorname.Text)
         dict.Add("PERSONALNR", Me.txtpersonalnr.Text)
         Return dict
@@ -128,13 +131,15 @@ Public Class Mitarbeiter
     End Sub
 
     Private Sub btndelete_Click(sender As Object, e As EventArgs) Handles btndelete.Click
+        If IsNothing(Me.dgvmitarbeiter.CurrentRow) Then Return
         If MsgBox("Möchten Sie wirklich diesen Mitarbeiter löschen?", MsgBoxStyle.YesNo, "Wirklich löschen?") = MsgBoxResult.Yes Then
             If Me.Sqlhelfer.DeleteRow("USER", "USER_Id", CType(Me.dgvmitarbeiter.CurrentRow.Cells("USER_Id").Value, Integer)) Then
                 Me.Sqlhelfer.FillDGV(Me.dgvmitarbeiter, "USER", , Me.ma_spalten)
+                dgvmitarbeiter_CurrentCellChanged(sender, e) 'Felder neu aus der aktuellen Zeile, die beim Neuladen leer war
             End If
         End If
     End Sub
-    Private Sub txtMAusername_TextChanged(sender As Object, e As EventArgs) Handles txtMAvorname.TextChanged, txtMAnachname.TextChanged, txtMAkurzinfo.TextChanged, txtMAabteilung.TextChanged, txtMAlogin.TextChanged, txtMApasswd.TextChanged
+    Private Sub txtMAusername_TextChanged(sender As Object, e As EventArgs) Handles txtMAvorname.TextChanged, txtMAnachname.TextChanged, txtMAkurzinfo.TextChanged, txtMAabteilung.TextChanged, txtMAlogin.TextChanged, txtMApasswd.TextChanged, txtpersonalnr.TextChanged
         If Me.datensatz <> "new" Then
             Me.datensatz = "changed"
         End If

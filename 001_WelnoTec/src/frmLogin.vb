@@ -2,6 +2,7 @@ Imports System.IO
 Imports System.Xml
 Imports System.Runtime.InteropServices
 Imports System.Xml.Serialization
+Imports System.Security.Cryptography
 
 Public Class frmLogin
 
@@ -48,10 +49,11 @@ Public Class frmLogin
             If IsNothing(fData) = True Then MsgBox("Falsche Zugangsdaten") : Exit Sub
             If My.Settings.license = "" Then MsgBox("Keine Aktive Lizenz!") : Exit Sub
 
-            If fData("PASSWD") = Me.PasswordTextBox.Text Then
+            If PasswortPruefen(Me.PasswordTextBox.Text, fData("PASSWD")) Then
 
                 My.Settings.LoginName = Me.UsernameTextBox.Text
-                My.Settings.LoginPasswd = Me.PasswordTextBox.Text
+                ' Kept encrypted for this Windows user (DPAPI), not in plain text.
+                My.Settings.LoginPasswd = Convert.ToBase64String(ProtectedData.Protect(System.Text.Encoding.UTF8.GetBytes(Me.PasswordTextBox.Text), Nothing, DataProtectionScope.CurrentUser))
                 My.Settings.LoginMandant = Me.MandantenComboBox.SelectedIndex
                 My.Settings.Save()
 
@@ -202,6 +204,7 @@ Process.GetProcessesByName(Process.GetCurrentProcess.ProcessName)
             End If
 
             Me.Close()
+            Exit Sub
         End If
 
         Me.KeyPreview = True
@@ -232,7 +235,7 @@ Process.GetProcessesByName(Process.GetCurrentProcess.ProcessName)
         Do While sr.EndOfStream = False
 
             Dim zeichen As Char = ";"
-            zeile = sr.ReadLine.Split(zeichen)
+            zeile = Felder(sr.ReadLine, zeichen)
             MandantenComboBox.AddItem(z, zeile(0))
             z = z + 1
             Mandanten.Add(zeile)
@@ -247,13 +250,27 @@ Process.GetProcessesByName(Process.GetCurrentProcess.ProcessName)
 
         'Feld Mandant
         UsernameTextBox.Text = My.Settings.LoginName
-        PasswordTextBox.Text = My.Settings.LoginPasswd
+        ' Restored only where it decrypts: an empty setting, or one kept in plain text before, is not.
+        Try
+            PasswordTextBox.Text = System.Text.Encoding.UTF8.GetString(ProtectedData.Unprotect(Convert.FromBase64String(My.Settings.LoginPasswd), Nothing, DataProtectionScope.CurrentUser))
+        Catch ex As Exception When TypeOf ex Is FormatException OrElse TypeOf ex Is CryptographicException
+        End Try
         If IsNumeric(My.Settings.LoginMandant) = True Then MandantenComboBox.SelectedIndex = My.Settings.LoginMandant
 
         licensecheck("")
 
 
     End Sub
+
+    ''' <summary>
+    ''' The values of one client line of setconf.txt; AdminTool writes a value that holds the
+    ''' separator in quotes.
+    ''' </summary>
+    Private Function Felder(ByVal Zeile As String, ByVal Trenner As Char) As String()
+        Dim Leser As New FileIO.TextFieldParser(New StringReader(Zeile)) With {.TrimWhiteSpace = False}
+        Leser.SetDelimiters(Trenner)
+        Return If(Leser.ReadFields(), {""})
+    End Function
 
     Private Function SerializeToXml(ByRef aList As Dictionary(Of String, Object)) As String
         Dim doc As New XmlDocument()

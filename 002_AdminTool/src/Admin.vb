@@ -46,7 +46,7 @@ Public Class Admin
         Dim Werte2(2) As String
         Do Until Leser.EndOfStream()
             werte = Leser.ReadLine
-            Me.DataGridView1.Rows.Add(werte.Split(";"))
+            Me.DataGridView1.Rows.Add(Felder(werte))
         Loop
         Leser.Close()
 
@@ -63,13 +63,32 @@ Public Class Admin
         'Serverdaten aus DGV exportieren
         Dim Buffer As String
         For Each dgvZelle As DataGridViewRow In Me.DataGridView1.Rows
-            Buffer = dgvZelle.Cells("Mandant").Value & ";" & dgvZelle.Cells("Server").Value & ";" & dgvZelle.Cells("Port").Value & ";" & dgvZelle.Cells("Benutzer").Value & ";" & dgvZelle.Cells("Passwort").Value & ";" & dgvZelle.Cells("Datenbank").Value & ";" & _
-                    dgvZelle.Cells("DBTyp").Value & ";" & dgvZelle.Cells("Datenbankversion").Value
+            Buffer = Feld(dgvZelle.Cells("Mandant").Value) & ";" & Feld(dgvZelle.Cells("Server").Value) & ";" & Feld(dgvZelle.Cells("Port").Value) & ";" & Feld(dgvZelle.Cells("Benutzer").Value) & ";" & Feld(dgvZelle.Cells("Passwort").Value) & ";" & Feld(dgvZelle.Cells("Datenbank").Value) & ";" & _
+                    Feld(dgvZelle.Cells("DBTyp").Value) & ";" & Feld(dgvZelle.Cells("Datenbankversion").Value)
             Schreiber.WriteLine(Buffer)
         Next
         Schreiber.Close()
         setnotexist = False
     End Sub
+
+    ''' <summary>
+    ''' Ein Wert für setconf.txt: in Anführungszeichen, deren eigene verdoppelt, wenn er ";" enthält
+    ''' oder mit einem Anführungszeichen beginnt, sonst wie er ist.
+    ''' </summary>
+    Private Function Feld(ByVal Wert As Object) As String
+        Dim Inhalt As String = CStr(Wert)
+        If Inhalt.Contains(";") OrElse Inhalt.StartsWith("""") Then Return """" & Inhalt.Replace("""", """""") & """"
+        Return Inhalt
+    End Function
+
+    ''' <summary>
+    ''' Die Werte einer Mandantenzeile aus setconf.txt, wie Feld sie schreibt.
+    ''' </summary>
+    Private Function Felder(ByVal Zeile As String) As String()
+        Dim Parser As New FileIO.TextFieldParser(New StringReader(Zeile)) With {.TrimWhiteSpace = False}
+        Parser.SetDelimiters(";")
+        Return If(Parser.ReadFields(), {""})
+    End Function
 
     Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         CreateConfig()
