@@ -44,6 +44,20 @@ Public Class AnruferTests
     End Sub
 
     <Fact>
+    Public Sub NachrichtenfilterZeigtDenUnicodeText()
+        Ui.Run(Sub()
+                   Dim text As String = "nummer=0301234"
+                   Dim cds As New WelnoTec.COPYDATASTRUC With {.cbData = text.Length * 2, .lpData = Marshal.StringToHGlobalUni(text)}
+                   Dim cdPtr As IntPtr = Marshal.AllocHGlobal(Marshal.SizeOf(cds))
+                   Marshal.StructureToPtr(cds, cdPtr, False)
+                   Assert.True(New WelnoTec.testing().PreFilterMessage(Message.Create(IntPtr.Zero, &H4A, IntPtr.Zero, cdPtr)))
+                   Marshal.FreeHGlobal(cds.lpData)
+                   Marshal.FreeHGlobal(cdPtr)
+                   Assert.Equal({text}, Ui.Meldungen.ToArray())
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub OhneTrefferMeldungUndHauptfensterBleibt()
         Ui.Run(Sub()
                    Dim haupt As WelnoTec.frmTdCRM = Umgebung.Anmelden()
@@ -51,6 +65,10 @@ Public Class AnruferTests
                    Dim f As WelnoTec.frmTdCRM = Anruf(haupt, "nummer=999", "vorname=Niemand")
                    Ui.Warte()
                    Assert.Equal("Kein Kundeneintrag gefunden.", Ui.Meldungen.Last())
+                   Assert.True(f.IsDisposed)
+                   f = Anruf(haupt, "ausgehend=1", "nummer=")
+                   Ui.Warte()
+                   Assert.Equal({"Kein Kundeneintrag gefunden.", "Kein Kundeneintrag gefunden."}, Ui.Meldungen.Skip(Ui.Meldungen.Count - 2).ToArray())
                    Assert.True(f.IsDisposed)
                    Assert.True(haupt.Visible)
                    Assert.False(WelnoTec.My.MyProject.Forms.frmLogin.IsDisposed)

@@ -20,6 +20,20 @@ Public Class HardwareTests
                                                               End Sub)
                    haupt.HinzufügenToolStripMenuItem1.PerformClick()
                    Assert.Equal("", zweite)
+                   ' The hardware row can't be written while its table is gone; the save runs after the
+                   ' script, so that its messages are answered.
+                   Ui.Dialog(Of WelnoTec.HardwareHinzufuegen)(Sub(d)
+                                                                  Umgebung.Abfrage("drop table Objekt")
+                                                                  d.TextBox1.Text = "Drucker"
+                                                                  d.BeginInvoke(New MethodInvoker(Sub()
+                                                                                                      d.btnKDspeichern.PerformClick()
+                                                                                                      Umgebung.Abfrage("CREATE TABLE [Objekt] ([Objekt_Id] INT IDENTITY(1,1) NOT NULL PRIMARY KEY, [ObjektName] NVARCHAR(100) NULL, [Kunde_Id] INT NOT NULL)")
+                                                                                                      d.Close()
+                                                                                                  End Sub))
+                                                              End Sub)
+                   haupt.btnHardHinzufügen.PerformClick()
+                   Assert.Equal("Fehler beim einfügen der Hardware", Ui.Meldungen.Last())
+                   Assert.Null(Umgebung.Wert("select * from ObjektInfo where Objekt_Id = 0"))
                End Sub)
     End Sub
 

@@ -7,9 +7,12 @@ Public Class KundenTests
     Public Sub KundeHinzufuegenUndImHauptfensterZeigen()
         Ui.Run(Sub()
                    Dim haupt As WelnoTec.frmTdCRM = Umgebung.Anmelden()
-                   Dim id As Integer = Umgebung.NeuerKunde(haupt, "Zeta KG", "Strasse", "Hauptstr. 1", "Telefon 1", "0301234")
+                   Dim id As Integer = Umgebung.NeuerKunde(haupt, "Zeta KG", "Strasse", "Hauptstr. 1,3", "Telefon 1", "0301234")
+                   Umgebung.Abfrage("insert into Kunde (Kunde_Id, Name) values (70000, 'Omega')")
                    Umgebung.NeuerKunde(haupt, "alpha GmbH")
-                   Assert.Equal({"alpha GmbH", "Zeta KG"}, haupt.cmbKunden.Items.Cast(Of String).ToArray())
+                   Assert.Equal({"alpha GmbH", "Omega", "Zeta KG"}, haupt.cmbKunden.Items.Cast(Of String).ToArray())
+                   haupt.cmbKunden.SelectedIndex = 70000
+                   Assert.Equal(70000, haupt.cmbKunden.SelectedValue)
                    Assert.Equal(10, CInt(Umgebung.Wert("select count(*) from KundenInfo where Kunde_Id = " & id)))
                    haupt.cmbKunden.SelectedIndex = id
                    Dim hw As Integer = Umgebung.NeueHardware(haupt, "Drucker", "Standort", "Büro")
@@ -17,7 +20,7 @@ Public Class KundenTests
                    Umgebung.NeuerEintrag(haupt, "Toner", New Date(2026, 3, 4))
                    haupt.cmbKunden.SelectedIndex = -1
                    haupt.cmbKunden.SelectedIndex = id
-                   Assert.Contains("Strasse=Hauptstr. 1", Texte(haupt.panKundeninfo))
+                   Assert.Contains("Strasse=Hauptstr. 1,3", Texte(haupt.panKundeninfo))
                    Assert.Contains("Telefon 1=0301234", Texte(haupt.panKundeninfo))
                    Assert.Equal({"Drucker"}, haupt.cmbHardware.Items.Cast(Of String).ToArray())
                    haupt.cmbHardware.SelectedIndex = hw
@@ -39,14 +42,14 @@ Public Class KundenTests
                        Ui.Dialog(Of WelnoTec.KundenHinzufuegen)(Sub(d)
                                                                     gesehen = d.TextBox1.Text & "/" & Ui.Feld(d, "Mobil 1").Text & "/" & Ui.Feld(d, "Fax 1").Text
                                                                     d.TextBox1.Text &= " neu"
-                                                                    Ui.Feld(d, "Fax 1").Text = "fax" & k
+                                                                    Ui.Feld(d, "Fax 1").Text = "fax " & k & ",5"
                                                                     d.btnKDspeichern.PerformClick()
                                                                 End Sub)
                        haupt.AusgewähltenBearbeitenToolStripMenuItem.PerformClick()
                        Assert.Equal(If(k = a, "Erster/0170/", "Zweiter/0171/"), gesehen)
                    Next
                    Assert.Equal({"Erster neu", "Zweiter neu"}, haupt.cmbKunden.Items.Cast(Of String).ToArray())
-                   Assert.Equal("fax" & b, Umgebung.Wert("select KundenInfoWert from KundenInfo where Kunde_Id = " & b & " and KundenInfoTitel = 'Fax 1'"))
+                   Assert.Equal("fax " & b & ",5", Umgebung.Wert("select KundenInfoWert from KundenInfo where Kunde_Id = " & b & " and KundenInfoTitel = 'Fax 1'"))
                    Assert.Equal(1, Umgebung.Abfrage("select * from LOG where TABELLE = 'Kunde' and [USER] = '1'").Count)
 
                    Umgebung.Abfrage("insert into LOG (TABELLE, DATENSATZ, [USER]) values ('Kunde', '" & a & "', '2')")

@@ -21,6 +21,10 @@ Public Class HardwareHinzufuegen
             Felder.Add("ObjektName", TextBox1.Text)
             Felder.Add("Kunde_Id", KundenId)
             ObjektId = frmTdCRM.SqlHelfer.InsertRow("Objekt", Felder)
+            If ObjektId = 0 Then
+                MsgBox("Fehler beim einfügen der Hardware")
+                Exit Sub
+            End If
 
         Else
 

@@ -13,6 +13,10 @@ Public Class KundenHinzufuegen
         Felder.Add("Name", TextBox1.Text)
         If Not EditierModus Then
             KundenId = frmTdCRM.SqlHelfer.InsertRow("Kunde", Felder)
+            If KundenId = 0 Then
+                MsgBox("Fehler beim einfügen des Kunden")
+                Exit Sub
+            End If
         Else
             frmTdCRM.SqlHelfer.UpdateRow("Kunde", KundenId, Felder)
         End If

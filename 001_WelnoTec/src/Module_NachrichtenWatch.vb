@@ -19,7 +19,8 @@ Public Class testing
             ' The field order of COPYDATASTRUC must match the sender's layout read here.
             cds = Marshal.PtrToStructure(m.LParam, cds.GetType())
             If cds.cbData > 0 Then
-                s = Marshal.PtrToStringUni(cds.lpData, cds.cbData)
+                ' cbData counts bytes, two to a Unicode character.
+                s = Marshal.PtrToStringUni(cds.lpData, cds.cbData \ 2)
                 MsgBox(s)
             End If
             ' Returning True keeps message 74 from being dispatched further.

@@ -6,7 +6,7 @@ Public Class UnboundComboBox
     ''' <summary>
     ''' Key i pairs with Items entry i; change both lists together.
     ''' </summary>
-    Private ValueList As New List(Of UShort)
+    Private ValueList As New List(Of Int32)
 
     Public Sub AddItem(Value As Int32, ItemString As String)
         Me.Items.Add(ItemString)

@@ -29,8 +29,9 @@ Public Class frmTdCRM
                     ret.Show()
                 End If
 
+                ' The base window procedure would set the result back to 0.
                 m.Result = 1
-                Exit Select
+                Return
 
         End Select
 
@@ -215,6 +216,8 @@ Public Class frmTdCRM
 
             If (query.EndsWith("OR ")) Then
                 query = query.Substring(0, query.Length - 3)
+            Else
+                query &= "1 = 0" ' no clause: no customer matches
             End If
 
             Dim matchesr As SqlClient.SqlDataReader = SqlHelfer.ExecCustomQuery(query)
@@ -443,17 +446,14 @@ Public Class frmTdCRM
         ' The OK handler copies both picker values into the locals before closing the dialog. If
         ' the dialog closes any other way, both stay at their default value and the report is
         ' still built.
-        AddHandler My.Forms.frmHistorienzeitspannenWahl.btnOK.Click, Sub()
-                                                                         started = My.Forms.frmHistorienzeitspannenWahl.DateTimePicker1.Value
-                                                                         finished = My.Forms.frmHistorienzeitspannenWahl.DateTimePicker2.Value
-                                                                         My.Forms.frmHistorienzeitspannenWahl.Close()
-                                                                     End Sub
+        Dim uebernehmen As EventHandler = Sub()
+                                              started = My.Forms.frmHistorienzeitspannenWahl.DateTimePicker1.Value
+                                              finished = My.Forms.frmHistorienzeitspannenWahl.DateTimePicker2.Value
+                                              My.Forms.frmHistorienzeitspannenWahl.Close()
+                                          End Sub
+        AddHandler My.Forms.frmHistorienzeitspannenWahl.btnOK.Click, uebernehmen
         frmHistorienzeitspannenWahl.ShowDialog()
-        RemoveHandler My.Forms.frmHistorienzeitspannenWahl.btnOK.Click, Sub()
-                                                                            started = My.Forms.frmHistorienzeitspannenWahl.DateTimePicker1.Value
-                                                                            finished = My.Forms.frmHistorienzeitspannenWahl.DateTimePicker2.Value
-                                                                            My.Forms.frmHistorienzeitspannenWahl.Close()
-                                                                        End Sub
+        RemoveHandler My.Forms.frmHistorienzeitspannenWahl.btnOK.Click, uebernehmen
         report = New FastReport.Report
         report.Load("CRM-Druck.frx")
 
