@@ -24,12 +24,13 @@ Public Class AdminToolTests
                    Assert.Equal("", f.txtMandant.Text)
                    Assert.Equal("1.0", f.txtDBVersion.Text)
                    Ausfuellen(f, "Firma A", "localhost", "1433", "sa", "p;w")
+                   f.ComboBox1.SelectedIndex = -1
                    f.btnSpeichern.PerformClick()
                    f.Close()
                    Assert.Contains("Konfiguration in Config-Datei geschrieben", Ui.Meldungen)
                    Dim zeilen As String() = File.ReadAllLines(Umgebung.Setconf)
                    Assert.Equal(6, zeilen.Length)
-                   Assert.Equal("Firma A;localhost;1433;sa;""p;w"";crm;MS-SQL;1.0", zeilen(5))
+                   Assert.Equal("Firma A;localhost;1433;sa;""p;w"";crm;;1.0", zeilen(5))
                    Assert.Equal("p;w", Oeffnen().DataGridView1.Rows(0).Cells("Passwort").Value)
                End Sub)
     End Sub

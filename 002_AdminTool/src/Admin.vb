@@ -76,7 +76,7 @@ Public Class Admin
     ''' oder mit einem Anführungszeichen beginnt, sonst wie er ist.
     ''' </summary>
     Private Function Feld(ByVal Wert As Object) As String
-        Dim Inhalt As String = CStr(Wert)
+        Dim Inhalt As String = Convert.ToString(Wert)
         If Inhalt.Contains(";") OrElse Inhalt.StartsWith("""") Then Return """" & Inhalt.Replace("""", """""") & """"
         Return Inhalt
     End Function
