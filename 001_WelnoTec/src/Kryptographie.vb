@@ -52,9 +52,7 @@ Module Kryptographie
         Using Zufall As New RNGCryptoServiceProvider
             Zufall.GetBytes(Salz)
         End Using
-        Using Ableitung As New Rfc2898DeriveBytes(Passwort, Salz, 100000, HashAlgorithmName.SHA256)
-            Return Convert.ToBase64String(Salz) & ":" & Convert.ToBase64String(Ableitung.GetBytes(32))
-        End Using
+        Return Convert.ToBase64String(Salz) & ":" & Ableitung(Passwort, Salz)
     End Function
 
     ''' <summary>
@@ -64,8 +62,15 @@ Module Kryptographie
     Public Function PasswortPruefen(ByVal Passwort As String, ByVal Gespeichert As String) As Boolean
         If Not RegularExpressions.Regex.IsMatch(Gespeichert, "^[A-Za-z0-9+/]{22}==:[A-Za-z0-9+/]{43}=$") Then Return Gespeichert = Passwort
         Dim Teile() As String = Gespeichert.Split(":"c)
-        Using Ableitung As New Rfc2898DeriveBytes(Passwort, Convert.FromBase64String(Teile(0)), 100000, HashAlgorithmName.SHA256)
-            Return Convert.ToBase64String(Ableitung.GetBytes(32)) = Teile(1)
+        Return Ableitung(Passwort, Convert.FromBase64String(Teile(0))) = Teile(1)
+    End Function
+
+    ''' <summary>
+    ''' der Hash-Teil für PasswortHash und PasswortPruefen: PBKDF2 (SHA-256, 100000 Runden), Base64-codiert.
+    ''' </summary>
+    Private Function Ableitung(ByVal Passwort As String, ByVal Salz() As Byte) As String
+        Using Pbkdf2 As New Rfc2898DeriveBytes(Passwort, Salz, 100000, HashAlgorithmName.SHA256)
+            Return Convert.ToBase64String(Pbkdf2.GetBytes(32))
         End Using
     End Function
 
