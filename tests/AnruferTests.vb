@@ -4,12 +4,12 @@ Imports System.Runtime.InteropServices
 Public Class AnruferTests
     ''' <summary>
     ''' Hands the arguments to the running main window as a second start of the program does:
-    ''' the COPYDATASTRUC built as frmLogin builds it, sent as WM_COPYDATA through the window
+    ''' the COPYDATASTRUCT built as frmLogin builds it, sent as WM_COPYDATA through the window
     ''' system's SendMessage (user32's is not to be had here, so Mono's own).
     ''' </summary>
     Private Shared Function Anruf(haupt As Form, ParamArray args As String()) As WelnoTec.frmTdCRM
         Dim c As String = String.Join("|", args) & vbNullChar
-        Dim cds As New WelnoTec.COPYDATASTRUC With {.dwData = IntPtr.Zero, .cbData = c.Length, .lpData = Marshal.StringToHGlobalAnsi(c)}
+        Dim cds As New WelnoTec.COPYDATASTRUCT With {.dwData = IntPtr.Zero, .cbData = c.Length, .lpData = Marshal.StringToHGlobalAnsi(c)}
         Dim cdPtr As IntPtr = Marshal.AllocHGlobal(Marshal.SizeOf(cds))
         Marshal.StructureToPtr(cds, cdPtr, False)
         Dim vorher As WelnoTec.frmTdCRM() = Application.OpenForms.OfType(Of WelnoTec.frmTdCRM).ToArray()
@@ -47,10 +47,10 @@ Public Class AnruferTests
     Public Sub NachrichtenfilterZeigtDenUnicodeText()
         Ui.Run(Sub()
                    Dim text As String = "nummer=0301234"
-                   Dim cds As New WelnoTec.COPYDATASTRUC With {.cbData = text.Length * 2, .lpData = Marshal.StringToHGlobalUni(text)}
+                   Dim cds As New WelnoTec.COPYDATASTRUCT With {.cbData = text.Length * 2, .lpData = Marshal.StringToHGlobalUni(text)}
                    Dim cdPtr As IntPtr = Marshal.AllocHGlobal(Marshal.SizeOf(cds))
                    Marshal.StructureToPtr(cds, cdPtr, False)
-                   Assert.True(New WelnoTec.testing().PreFilterMessage(Message.Create(IntPtr.Zero, &H4A, IntPtr.Zero, cdPtr)))
+                   Assert.True(New WelnoTec.NachrichtenWatch().PreFilterMessage(Message.Create(IntPtr.Zero, &H4A, IntPtr.Zero, cdPtr)))
                    Marshal.FreeHGlobal(cds.lpData)
                    Marshal.FreeHGlobal(cdPtr)
                    Assert.Equal({text}, Ui.Meldungen.ToArray())

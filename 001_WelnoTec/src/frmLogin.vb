@@ -12,7 +12,7 @@ Public Class frmLogin
     Public Declare Function SendMessage Lib "User32" Alias "SendMessage" (ByVal _
  Handle As IntPtr, ByVal msg As Integer, ByVal wParam As IntPtr, ByVal lParam As _
  IntPtr) As IntPtr
-    Const WM_COPYDATA As Integer = &H4A
+    Friend Const WM_COPYDATA As Integer = &H4A
     Private Sub OK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK.Click
 
         'Authenticate
@@ -184,7 +184,7 @@ Process.GetProcessesByName(Process.GetCurrentProcess.ProcessName)
                         Next
                         c = c.Substring(0, c.Length - 1)
                         c = c & vbNullChar
-                        Dim cds As New COPYDATASTRUC
+                        Dim cds As New COPYDATASTRUCT
                         With cds
                             .dwData = Process.GetCurrentProcess.MainWindowHandle
                             .cbData = c.Length
@@ -193,7 +193,7 @@ Process.GetProcessesByName(Process.GetCurrentProcess.ProcessName)
                         End With
                         Dim cdPtr As IntPtr = Marshal.AllocHGlobal(Marshal.SizeOf(cds))
                         Marshal.StructureToPtr(cds, cdPtr, False)
-                        Dim y As New COPYDATASTRUC
+                        Dim y As New COPYDATASTRUCT
                         y = Marshal.PtrToStructure(cdPtr, y.GetType)
                         result = SendMessage(targetProgram.MainWindowHandle, _
                             WM_COPYDATA, IntPtr.Zero, cdPtr)

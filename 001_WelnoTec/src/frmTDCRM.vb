@@ -10,8 +10,8 @@ Public Class frmTdCRM
     ''' </summary>
     Protected Overrides Sub WndProc(ByRef m As Message)
         Select Case m.Msg
-            Case &H4A
-                Dim CDS As New COPYDATASTRUC
+            Case frmLogin.WM_COPYDATA
+                Dim CDS As New COPYDATASTRUCT
                 ' The arguments go into the new window's MessageQueue before Show, because Show
                 ' raises Load, and Load reads the queue. If the order is swapped, the window opens
                 ' with no customer preselected.
