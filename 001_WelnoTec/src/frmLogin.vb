@@ -21,7 +21,7 @@ Public Class frmLogin
 
             MsgBox("Sie müssen einen Mandanten auswählen, bevor Sie sich anmelden können!")
         Else
-            Dim mandantIndex As Short = CShort(MandantenComboBox.SelectedIndex)
+            Dim mandantIndex As Integer = MandantenComboBox.SelectedIndex
             My.Settings.Server = Mandanten(mandantIndex)(1)
             My.Settings.Port = Mandanten(mandantIndex)(2)
             My.Settings.DbUser = Mandanten(mandantIndex)(3)
@@ -35,15 +35,13 @@ Public Class frmLogin
             myConnections.Add(My.Settings.DbUser)
             myConnections.Add(My.Settings.Passwd)
             myConnections.Add(My.Settings.Datab)
-            With myConnections
-                Try
-                    objDB = New SqlHelper(myConnections)
-                Catch objDBex
-                    MsgBox(objDBex.Message)
-                    Me.Close()
-                    Exit Sub
-                End Try
-            End With
+            Try
+                objDB = New SqlHelper(myConnections)
+            Catch objDBex
+                MsgBox(objDBex.Message)
+                Me.Close()
+                Exit Sub
+            End Try
             myConnections.Clear()
             fData = objDB.FindBy("USER", "USERNAME", Me.UsernameTextBox.Text, "*")
             If IsNothing(fData) = True Then MsgBox("Falsche Zugangsdaten") : Exit Sub
@@ -113,7 +111,7 @@ Public Class frmLogin
 
                 MsgBox("Sie müssen einen Mandanten auswählen, bevor Sie sich anmelden können!")
             Else
-                Dim mandantIndex As Short = CShort(MandantenComboBox.SelectedIndex)
+                Dim mandantIndex As Integer = MandantenComboBox.SelectedIndex
                 My.Settings.Server = Mandanten(mandantIndex)(1)
                 My.Settings.Port = Mandanten(mandantIndex)(2)
                 My.Settings.DbUser = Mandanten(mandantIndex)(3)
@@ -130,15 +128,13 @@ Public Class frmLogin
 
                 Me.KeyPreview = True
 
-                With myConnections
-                    Try
-                        objDB = New SqlHelper(myConnections)
-                    Catch objDBex
-                        MsgBox(objDBex.Message)
-                        Me.Close()
-                        Exit Sub
-                    End Try
-                End With
+                Try
+                    objDB = New SqlHelper(myConnections)
+                Catch objDBex
+                    MsgBox(objDBex.Message)
+                    Me.Close()
+                    Exit Sub
+                End Try
                 myConnections.Clear()
 
                 objDB.DelRow("LOG", New Dictionary(Of String, String) From {{"TABELLE", "LIZENZ"}})
@@ -150,7 +146,7 @@ Public Class frmLogin
 
         End If
 
-        If e.KeyCode = 13 Then
+        If e.KeyCode = Keys.Enter Then
             OK.PerformClick()
 
         End If
@@ -188,13 +184,10 @@ Process.GetProcessesByName(Process.GetCurrentProcess.ProcessName)
                         With cds
                             .dwData = Process.GetCurrentProcess.MainWindowHandle
                             .cbData = c.Length
-                            .lpData = Marshal.AllocHGlobal(.cbData)
                             .lpData = Marshal.StringToHGlobalAnsi(c)
                         End With
                         Dim cdPtr As IntPtr = Marshal.AllocHGlobal(Marshal.SizeOf(cds))
                         Marshal.StructureToPtr(cds, cdPtr, False)
-                        Dim y As New COPYDATASTRUCT
-                        y = Marshal.PtrToStructure(cdPtr, y.GetType)
                         result = SendMessage(targetProgram.MainWindowHandle, _
                             WM_COPYDATA, IntPtr.Zero, cdPtr)
                         Marshal.FreeHGlobal(cds.lpData)
@@ -217,12 +210,6 @@ Process.GetProcessesByName(Process.GetCurrentProcess.ProcessName)
         End If
 
         Dim sr As New StreamReader(My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData & "\..\setconf.txt")
-        Dim lines As New List(Of String)
-        While sr.EndOfStream = False
-            lines.Add(sr.ReadLine)
-        End While
-        sr.Close()
-        sr = New StreamReader(My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData & "\..\setconf.txt")
         Dim zz As Integer = 0
         Do
             Anwendungseinstellungen.Add(sr.ReadLine)
@@ -234,8 +221,7 @@ Process.GetProcessesByName(Process.GetCurrentProcess.ProcessName)
 
         Do While sr.EndOfStream = False
 
-            Dim zeichen As Char = ";"
-            zeile = Felder(sr.ReadLine, zeichen)
+            zeile = Felder(sr.ReadLine, ";"c)
             MandantenComboBox.AddItem(z, zeile(0))
             z = z + 1
             Mandanten.Add(zeile)
@@ -244,9 +230,6 @@ Process.GetProcessesByName(Process.GetCurrentProcess.ProcessName)
 
         sr.Close()
 
-
-        Dim datum As DateTime = Date.Now
-        Dim jahr As Integer = Format(datum, "yyyy")
 
         'Feld Mandant
         UsernameTextBox.Text = My.Settings.LoginName
