@@ -16,7 +16,7 @@ Public Class Mitarbeiter
         Me.KeyPreview = True
     End Sub
     Private Sub funktionstasten(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
-        If e.KeyCode = 27 Then 'ESCAPE
+        If e.KeyCode = Keys.Escape Then
             If MsgBox("alle Eingaben löschen?", vbOKCancel, False) = vbOK Then
                 Me.Close()
                 Me.Dispose()
@@ -26,18 +26,18 @@ Public Class Mitarbeiter
 
 
     End Sub
-    Private Sub txtkdnrnr_enter(sender As Object, e As KeyPressEventArgs) Handles txtMAvorname.KeyPress
-        If e.KeyChar = Chr(13) Then
+    Private Sub txtmavorname_enter(sender As Object, e As KeyPressEventArgs) Handles txtMAvorname.KeyPress
+        If e.KeyChar = ControlChars.Cr Then
             Me.txtMAnachname.Focus()
         End If
     End Sub
     Private Sub nachname_enter(sender As Object, e As KeyPressEventArgs) Handles txtMAnachname.KeyPress
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             Me.txtMAlogin.Focus()
         End If
     End Sub
     Private Sub txtmalogin_enter(sender As Object, e As KeyPressEventArgs) Handles txtMAlogin.KeyPress
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             Me.txtMApasswd.Focus()
         End If
         
@@ -47,28 +47,28 @@ Public Class Mitarbeiter
 
     End Sub
     Private Sub cmbmarolle_enter(sender As Object, e As KeyPressEventArgs)
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             Me.txtpersonalnr.Focus()
         End If
     End Sub
     Private Sub txtpersonalnr_enter(sender As Object, e As KeyPressEventArgs) Handles txtpersonalnr.KeyPress
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             Me.txtMAabteilung.Focus()
         End If
     End Sub
     Private Sub txtmaabteilung_enter(sender As Object, e As KeyPressEventArgs) Handles txtMAabteilung.KeyPress
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             Me.txtMAkurzinfo.Focus()
         End If
     End Sub
     Private Sub txtmakurzinfo_enter(sender As Object, e As KeyPressEventArgs) Handles txtMAkurzinfo.KeyPress
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             Me.btnsave.Focus()
         End If
     End Sub
 
     Private Sub btnsave_enter(sender As Object, e As KeyPressEventArgs) Handles btnsave.KeyPress
-        If e.KeyChar = Chr(13) Then 'Enter
+        If e.KeyChar = ControlChars.Cr Then
             Me.btnsave.PerformClick()
         End If
     End Sub
@@ -139,7 +139,7 @@ Public Class Mitarbeiter
             End If
         End If
     End Sub
-    Private Sub txtMAusername_TextChanged(sender As Object, e As EventArgs) Handles txtMAvorname.TextChanged, txtMAnachname.TextChanged, txtMAkurzinfo.TextChanged, txtMAabteilung.TextChanged, txtMAlogin.TextChanged, txtMApasswd.TextChanged, txtpersonalnr.TextChanged
+    Private Sub Eingabe_TextChanged(sender As Object, e As EventArgs) Handles txtMAvorname.TextChanged, txtMAnachname.TextChanged, txtMAkurzinfo.TextChanged, txtMAabteilung.TextChanged, txtMAlogin.TextChanged, txtMApasswd.TextChanged, txtpersonalnr.TextChanged
         If Me.datensatz <> "new" Then
             Me.datensatz = "changed"
         End If
