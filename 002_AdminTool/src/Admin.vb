@@ -19,7 +19,7 @@ Public Class Admin
 
     End Sub
 
-    Private Sub Form1_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub Admin_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
         If Not My.Computer.FileSystem.FileExists(My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData & "\..\setconf.txt") Then
             setnotexist = True
             CreateConfig()
@@ -27,14 +27,7 @@ Public Class Admin
             setnotexist = False
         End If
         'Übernahme der Datenbankeinstellungen aus Datenbankdatei
-        Dim setconf As New StreamReader(My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData & "\..\setconf.txt")
         Dim werte As String
-        Dim config As New List(Of String)
-        Do Until setconf.EndOfStream
-            config.Add(setconf.ReadLine)
-        Loop
-        setconf.Close()
-
         Leser = New StreamReader(My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData & "\..\setconf.txt")
         Dim counter As Integer = 0
         Do
@@ -43,7 +36,6 @@ Public Class Admin
         Loop Until counter >= 5
 
         'Config in DataGridView schreiben
-        Dim Werte2(2) As String
         Do Until Leser.EndOfStream()
             werte = Leser.ReadLine
             Me.DataGridView1.Rows.Add(Felder(werte))
@@ -62,9 +54,9 @@ Public Class Admin
 
         'Serverdaten aus DGV exportieren
         Dim Buffer As String
-        For Each dgvZelle As DataGridViewRow In Me.DataGridView1.Rows
-            Buffer = Feld(dgvZelle.Cells("Mandant").Value) & ";" & Feld(dgvZelle.Cells("Server").Value) & ";" & Feld(dgvZelle.Cells("Port").Value) & ";" & Feld(dgvZelle.Cells("Benutzer").Value) & ";" & Feld(dgvZelle.Cells("Passwort").Value) & ";" & Feld(dgvZelle.Cells("Datenbank").Value) & ";" & _
-                    Feld(dgvZelle.Cells("DBTyp").Value) & ";" & Feld(dgvZelle.Cells("Datenbankversion").Value)
+        For Each dgvZeile As DataGridViewRow In Me.DataGridView1.Rows
+            Buffer = Feld(dgvZeile.Cells("Mandant").Value) & ";" & Feld(dgvZeile.Cells("Server").Value) & ";" & Feld(dgvZeile.Cells("Port").Value) & ";" & Feld(dgvZeile.Cells("Benutzer").Value) & ";" & Feld(dgvZeile.Cells("Passwort").Value) & ";" & Feld(dgvZeile.Cells("Datenbank").Value) & ";" & _
+                    Feld(dgvZeile.Cells("DBTyp").Value) & ";" & Feld(dgvZeile.Cells("Datenbankversion").Value)
             Schreiber.WriteLine(Buffer)
         Next
         Schreiber.Close()
@@ -90,7 +82,7 @@ Public Class Admin
         Return If(Parser.ReadFields(), {""})
     End Function
 
-    Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
+    Private Sub Admin_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         CreateConfig()
         MsgBox("Konfiguration in Config-Datei geschrieben")
     End Sub
@@ -143,7 +135,6 @@ Public Class Admin
         If IsNothing(DataGridView1.CurrentCell) Then
             Exit Sub
         End If
-        Dim temp As New List(Of String)
         txtMandant.Text = DataGridView1.CurrentRow.Cells("Mandant").Value
         txtServer.Text = DataGridView1.CurrentRow.Cells("Server").Value
         txtPort.Text = DataGridView1.CurrentRow.Cells("Port").Value
