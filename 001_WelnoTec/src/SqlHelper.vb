@@ -174,7 +174,6 @@ Public Class SqlHelper
             query &= " order by " + TabellenName & "_Id DESC"
         End If
 
-        Dim cmd As SqlCommand = New SqlCommand(query, Conn)
         Dim dr As SqlDataReader = ExecuteCommand(query)
         If IsNothing(dr) Then
             Return Nothing
@@ -369,7 +368,6 @@ Public Class SqlHelper
         Next
         query = query.Substring(0, query.Length - 1)
         query = query & " where " & TabellenName & "_Id = " & Id.ToString()
-        Dim cmd As SqlCommand = New SqlCommand(query, Conn)
         Dim dr As SqlDataReader = ExecuteCommand(query)
         If IsNothing(dr) Then
             Return False
@@ -430,7 +428,6 @@ Public Class SqlHelper
         Next
         query = query.Substring(0, query.Length - 1)
         query = query & " where " & "REC_ID = " & Id.ToString()
-        Dim cmd As SqlCommand = New SqlCommand(query, Conn)
         Dim dr As SqlDataReader = ExecuteCommand(query)
         If IsNothing(dr) Then
             Return False
@@ -493,7 +490,6 @@ Public Class SqlHelper
         query = query.Substring(0, query.Length - 1)
         query &= ")"
 
-        Dim cmd As SqlCommand = New SqlCommand(query, Conn)
         Dim dr As SqlDataReader = ExecuteCommand(query)
 
 
@@ -681,11 +677,11 @@ Public Class SqlHelper
                     If Not IsNothing(daten) Then
                         Select Case TypeName(Combo)
                             Case "UnboundComboBox"
-                                For Each person As Dictionary(Of String, Object) In daten
+                                For Each zeile As Dictionary(Of String, Object) In daten
                                     If Not String.IsNullOrWhiteSpace(Combo.AnzeigeSpalte) Then
-                                        Combo.AddItem(person("REC_ID"), person(Combo.AnzeigeSpalte))
+                                        Combo.AddItem(zeile("REC_ID"), zeile(Combo.AnzeigeSpalte))
                                     Else
-                                        Combo.AddItem(person("REC_ID"), person("BEZEICHNUNG"))
+                                        Combo.AddItem(zeile("REC_ID"), zeile("BEZEICHNUNG"))
                                     End If
                                 Next
                         End Select
@@ -700,8 +696,8 @@ Public Class SqlHelper
     End Sub
 
     Public Function NK_Index(Nummernkreis As String) As Integer
-        Dim NummernkreisePerson As Dictionary(Of String, Object) = FindBy("NUMMERNKREISE", "KREIS", Nummernkreis)
-        Return NummernkreisePerson("REC_ID")
+        Dim NummernkreisZeile As Dictionary(Of String, Object) = FindBy("NUMMERNKREISE", "KREIS", Nummernkreis)
+        Return NummernkreisZeile("REC_ID")
 
     End Function
 
@@ -719,28 +715,28 @@ Public Class SqlHelper
     End Function
 
     Public Function NK_Suffix(Nummernkreis As String) As String
-        Dim NummernkreisePerson As Dictionary(Of String, Object) = FindBy("NUMMERNKREISE", "KREIS", Nummernkreis, "SUFFIX")
-        If IsDBNull(NummernkreisePerson("SUFFIX")) Then
+        Dim NummernkreisZeile As Dictionary(Of String, Object) = FindBy("NUMMERNKREISE", "KREIS", Nummernkreis, "SUFFIX")
+        If IsDBNull(NummernkreisZeile("SUFFIX")) Then
             Return ""
         Else
-            Return NummernkreisePerson("SUFFIX").ToString()
+            Return NummernkreisZeile("SUFFIX").ToString()
         End If
 
     End Function
 
     Public Function NK_Praefix(Nummernkreis As String) As String
-        Dim NummernkreisePerson As Dictionary(Of String, Object) = FindBy("NUMMERNKREISE", "KREIS", Nummernkreis, "PREFIX")
-        If IsDBNull(NummernkreisePerson("PREFIX")) Then
+        Dim NummernkreisZeile As Dictionary(Of String, Object) = FindBy("NUMMERNKREISE", "KREIS", Nummernkreis, "PREFIX")
+        If IsDBNull(NummernkreisZeile("PREFIX")) Then
             Return ""
         Else
-            Return NummernkreisePerson("PREFIX").ToString()
+            Return NummernkreisZeile("PREFIX").ToString()
         End If
 
     End Function
 
     Public Function NK_NaechsteNummer(Nummernkreis As String) As Int64
-        Dim NummernkreisePerson As Dictionary(Of String, Object) = FindBy("NUMMERNKREISE", "KREIS", Nummernkreis, "NAECHSTENUMMER")
-        Return CLng(NummernkreisePerson("NAECHSTENUMMER"))
+        Dim NummernkreisZeile As Dictionary(Of String, Object) = FindBy("NUMMERNKREISE", "KREIS", Nummernkreis, "NAECHSTENUMMER")
+        Return CLng(NummernkreisZeile("NAECHSTENUMMER"))
     End Function
     Public Function GetRecId(ByRef TabellenName As String, ByRef Bedingungen As Dictionary(Of String, Object)) As Integer
         DatenBereinigung(TabellenName)
