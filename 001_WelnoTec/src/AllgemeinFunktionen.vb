@@ -257,7 +257,6 @@ Module AllgemeinFunktionen
     ''' <returns>True, wenn der Datensatz vom aktuellen Benutzer bearbeitet werden darf.</returns>
     Public Function CheckLock(ByVal Tabelle As String, ByVal DatensatzId As Long) As Boolean
         Dim SperrArray As ArrayList
-        Dim SperrDatensatz As Dictionary(Of String, Object)
         Dim SperrenCount As Integer
         ' This looks up the LOG rows for this table, narrowed to the given record id.
         SperrArray = frmTdCRM.SqlHelfer.GetAllBy(

@@ -49,7 +49,7 @@ Public Class HardwareHinzufuegen
                 Felder.Add("ObjektInfoWert", obj.Text)
                 rw = frmTdCRM.SqlHelfer.InsertRow("ObjektInfo", Felder)
                 ' A result of 0 counts as failure and ends the save without closing the form.
-                If rw = False Then
+                If rw = 0 Then
                     MsgBox("Fehler beim einfügen der Infos für die Hardware")
                     Exit Sub
                 End If
@@ -78,9 +78,9 @@ Public Class HardwareHinzufuegen
     Public Overloads Sub ShowDialog(ByVal KundeId As Long, Optional ByVal EditierModus As Boolean = False)
 
         If EditierModus = True Then
-            Dim RsKunde = frmTdCRM.SqlHelfer.FindBy("Objekt", "Objekt_Id", KundeId, "*")
+            Dim RsObjekt = frmTdCRM.SqlHelfer.FindBy("Objekt", "Objekt_Id", KundeId, "*")
 
-            If IsNothing(RsKunde) Then
+            If IsNothing(RsObjekt) Then
                 MsgBox("Es wurde keine gültiger Hardware ausgewählt.")
                 Exit Sub
             End If

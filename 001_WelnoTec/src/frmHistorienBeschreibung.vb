@@ -32,9 +32,9 @@ Public Class frmHistorienBeschreibung
 
         Dim HistItem = frmTdCRM.SqlHelfer.FindBy("ObjektHistorie", "ObjektHistorie_Id", HisId.ToString, "*")
         Dim ObjItem = frmTdCRM.SqlHelfer.FindBy("Objekt", "Objekt_Id", HistItem("Objekt_Id"), "*")
-        Dim Knde = frmTdCRM.SqlHelfer.FindBy("Kunde", "Kunde_Id", ObjItem("Kunde_Id"), "*")
+        Dim Kunde = frmTdCRM.SqlHelfer.FindBy("Kunde", "Kunde_Id", ObjItem("Kunde_Id"), "*")
 
-        ds.Tables("Kunde").Rows.Add(Linq.Enumerable.ToArray(Knde.Values))
+        ds.Tables("Kunde").Rows.Add(Linq.Enumerable.ToArray(Kunde.Values))
         ds.Tables("Objekt").Rows.Add(Linq.Enumerable.ToArray(ObjItem.Values))
         ds.Tables("ObjektHistorie").Rows.Add(Linq.Enumerable.ToArray(HistItem.Values))
 

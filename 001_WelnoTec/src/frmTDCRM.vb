@@ -15,7 +15,7 @@ Public Class frmTdCRM
                 ' The arguments go into the new window's MessageQueue before Show, because Show
                 ' raises Load, and Load reads the queue. If the order is swapped, the window opens
                 ' with no customer preselected.
-                Dim ret As New frmTdCRM
+                Dim neuesFenster As New frmTdCRM
                 Dim Argumente As String
 
                 CDS = Marshal.PtrToStructure(m.LParam, CDS.GetType)
@@ -25,8 +25,8 @@ Public Class frmTdCRM
 
                     ' cbData counts the sender's closing null character, which is no part of the text.
                     Argumente = Marshal.PtrToStringAnsi(CDS.lpData, CDS.cbData).TrimEnd(vbNullChar)
-                    ret.MessageQueue.Add(Argumente)
-                    ret.Show()
+                    neuesFenster.MessageQueue.Add(Argumente)
+                    neuesFenster.Show()
                 End If
 
                 ' The base window procedure would set the result back to 0.
@@ -367,7 +367,7 @@ Public Class frmTdCRM
         frmHistorieHinzu.ShowDialog(cmbHardware.SelectedValue)
     End Sub
 
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KompletteKundendokumentationToolStripMenuItem.Click
+    Private Sub btnDruckKunde_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KompletteKundendokumentationToolStripMenuItem.Click
         ' 0 means no customer is selected.
         If cmbKunden.SelectedValue = 0 Then Exit Sub
         Dim report As New FastReport.Report
@@ -468,19 +468,19 @@ Public Class frmTdCRM
                 For Each objektinfo As Dictionary(Of String, Object) In .GetAllBy("ObjektInfo", "Objekt_Id", objekt("Objekt_Id"))
                     daten.Tables("ObjektInfo").Rows.Add(objektinfo.Values.ToArray())
                 Next
-                Dim dbcon As SqlClient.SqlDataReader
+                Dim dr As SqlClient.SqlDataReader
                 Dim objektHistorieZeiten As New ArrayList
                 ' Both dates are sent as short date strings, so the server has to read them in the
                 ' same day/month order. BETWEEN includes both the start and the end date.
-                dbcon = SqlHelfer.ExecCustomQuery("select" & vbCrLf & "   *" & vbCrLf & "from" & vbCrLf & "   ObjektHistorie" & vbCrLf & "where" & vbCrLf & "   Objekt_Id = " & objekt("Objekt_Id") & " and " & vbCrLf & "   ObjektHistorieDatum between " & vbCrLf & "       Convert(date,'" & started.ToShortDateString & "') and" & vbCrLf & "       Convert(date,'" & finished.ToShortDateString & "')")
-                If Not IsNothing(dbcon) Then
-                    While dbcon.Read()
+                dr = SqlHelfer.ExecCustomQuery("select" & vbCrLf & "   *" & vbCrLf & "from" & vbCrLf & "   ObjektHistorie" & vbCrLf & "where" & vbCrLf & "   Objekt_Id = " & objekt("Objekt_Id") & " and " & vbCrLf & "   ObjektHistorieDatum between " & vbCrLf & "       Convert(date,'" & started.ToShortDateString & "') and" & vbCrLf & "       Convert(date,'" & finished.ToShortDateString & "')")
+                If Not IsNothing(dr) Then
+                    While dr.Read()
                         ' VB array bounds are upper indices, hence FieldCount - 1.
-                        Dim rowValues((dbcon.FieldCount - 1)) As Object
-                        dbcon.GetValues(rowValues)
+                        Dim rowValues((dr.FieldCount - 1)) As Object
+                        dr.GetValues(rowValues)
                         objektHistorieZeiten.Add(rowValues)
                     End While
-                    dbcon.Close()
+                    dr.Close()
                 End If
                 SqlHelfer.CloseCon()
 
