@@ -11,7 +11,7 @@ Module Kryptographie
     ''' </summary>
     ''' <param name="Input">der Input</param>
     ''' <returns>entschlüsselten String</returns>
-    Public Function EncodeMd5(ByVal Input As String) As String
+    Public Function Entschluesseln(ByVal Input As String) As String
         'http://msdn.microsoft.com/de-de/library/wkx228xk%28v=vs.100%29.aspx
         'initialisiere Encoder und Decoder.
         Dim Decoder As New RijndaelManaged
